@@ -29,8 +29,9 @@ database() { su postgres -c "psql -tAq $*"; }
 dotnet build src/App.vbproj -nologo -v quiet
 
 stop() {
-    [ -f $RUN/fastcgi.pid ] && kill "$(cat $RUN/fastcgi.pid)" 2>/dev/null || true
-    [ -f $RUN/nginx.pid ] && kill "$(cat $RUN/nginx.pid)" 2>/dev/null || true
+    for pid in $(cat $RUN/*.pid 2>/dev/null); do
+        kill $pid 2>/dev/null && while kill -0 $pid 2>/dev/null; do sleep 0.2; done
+    done
     rm -f $RUN/*.pid
 }
 stop
