@@ -4,6 +4,30 @@
 <html>
 <head>
     <title>Chart Locator</title>
+    <script src="Scripts/jquery-1.10.2.min.js"></script>
+    <script>
+        // Locates the typed number: btnloadgraph posts back through the update panel.
+        function enterkeypress() { $('#btnloadgraph').click(); }
+        function ShowError(title, message) { $('#divError').text(title + ': ' + message); }
+        $(document).on('keypress', '#txtPatientID', function (e) {
+            if (e.which == 13) { enterkeypress(); return false; }
+        });
+        // A previous chart-out date loads its movement into the frame.
+        $(document).on('click', '#tblprev div', function () {
+            $('#hdnoutdate').val($(this).find('#hdnprevdate').val());
+            $('#hdnVscSlno').val($(this).find('#hdnvisitno').val());
+            $('#hdnipop').val($(this).find('#hdnchctype').val());
+            $('#hdnrefno').val($(this).find('#hdnchkinslno').val());
+            $('#tblprev div').removeClass('selectdate');
+            $(this).addClass('selectdate');
+            $('#btnprevload').click();
+        });
+    </script>
+    <style>
+        .selectdate { background-color: #cfe3ff; border-left: 4px solid #2a6ebb; }
+        .SubText { font-size: 16px; }
+        .LGBorder { padding: 4px; }
+    </style>
 </head>
 <body>
     <form id="form1" runat="server">
@@ -22,8 +46,9 @@
                     Mobile <input type="text" id="txtMobile" runat="server" readonly="readonly" />
                     <input type="hidden" id="hidAddress1" runat="server" />
                     Address <textarea id="txtAddress" runat="server" readonly="readonly"></textarea>
-                    <button type="button" id="btnClear" runat="server">Clear</button>
+                    <button type="button" id="btnClear" runat="server" onclick="location.href = location.pathname">Clear</button>
                 </div>
+                <div id="divError" style="color:red"></div>
                 <table>
                     <tr><td>Patient No</td><td><div id="divLbl_pId" runat="server"></div></td></tr>
                     <tr><td>Gender</td><td><div id="divLbl_gender" runat="server"></div></td></tr>
@@ -45,7 +70,11 @@
                 </div>
             </ContentTemplate>
         </asp:UpdatePanel>
-        <asp:UpdatePanel ID="UpdatePanel1" runat="server">
+        <%-- Refreshed by Locate alone, so that a picked date stays marked. --%>
+        <asp:UpdatePanel ID="UpdatePanel1" runat="server" UpdateMode="Conditional">
+            <Triggers>
+                <asp:AsyncPostBackTrigger ControlID="btnloadgraph" />
+            </Triggers>
             <ContentTemplate>
                 <div id="divprevdate" runat="server" style="margin-top:100px"></div>
             </ContentTemplate>

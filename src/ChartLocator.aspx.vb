@@ -93,10 +93,15 @@ Partial Public Class MRD_ChartLocator
         txtPatientName.Value = ""
         hdnptno.Value = ""
         hdnrefno.Value = ""
+        hdnoutdate.Value = ""
+        hdnipop.Value = ""
+        hdnVscSlno.Value = ""
 
         iFrameGraphPage.Attributes("src") = ""
-        ' The attribute is also removed in the browser, alongside clearing it on the server.
-        RunScript("$('#iFrameGraphPage').removeAttr('src');")
+        divLbl_pId.InnerHtml = ""
+        divLbl_PatientName.InnerHtml = ""
+        divLbl_gender.InnerHtml = ""
+        LblConStatus.Visible = False
         divLbl_chartoutdate.InnerHtml = ""
         divLbl_chartindate.InnerHtml = ""
         divLbl_chartocation.InnerHtml = ""

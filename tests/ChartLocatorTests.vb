@@ -84,9 +84,31 @@ Public Class ChartLocatorTests
         Assert.Contains("ShowError('Warning','No data available to track chart')", page)
         Assert.Equal("", Shown(page, "txtPatientID"))
         Assert.Equal("", Shown(page, "txtPatientName"))
+        Assert.Equal("", Shown(page, "divLbl_PatientName"))
+        Assert.Equal("", Shown(page, "divLbl_gender"))
+        Assert.Equal("", Shown(page, "divLbl_pId"))
         Assert.Equal("", Shown(page, "divLbl_chartocation"))
+        Assert.DoesNotContain("LblConStatus", page)
         Assert.Equal("", Shown(page, "iFrameGraphPage"))
         Assert.DoesNotContain("tblprev'", page)
+    End Sub
+
+    <Theory>
+    <InlineData("9002", "10/03/2026 14:05:00", "IP200", "I", "refno=9002&ptno=TEST1&callfrom=trackchart&type=I&Outdate=10%2f03%2f2026+14%3a05%3a00&Ipno=IP200")>
+    <InlineData("", "05/01/2026 09:30:00", "", "R", "refno=&ptno=TEST1&callfrom=trackchartprev&type=R&Outdate=05%2f01%2f2026+09%3a30%3a00&Ipno=")>
+    Public Sub PickingAPreviousDateLoadsItsMovementIntoTheFrame(ByVal refno As String, ByVal outdate As String, ByVal visit As String, ByVal type As String, ByVal query As String)
+        Dim page = Post(Locate(Open(), "TEST1"), "btnprevload", "hdnrefno", refno, "hdnoutdate", outdate, "hdnVscSlno", visit, "hdnipop", type)
+        Assert.Equal("../MRD/TrackChart.aspx?" & query, Shown(page, "iFrameGraphPage"))
+    End Sub
+
+    <Fact>
+    Public Sub LocateAfterAnotherPatientShowsNoneOfTheEarlierOne()
+        Dim page = Post(Locate(Open(), "TEST1"), "btnprevload", "hdnoutdate", "05/01/2026 09:30:00", "hdnrefno", "")
+        page = Locate(page, "TEST2")
+        Assert.Equal("Ravi Nair", Shown(page, "divLbl_PatientName"))
+        Assert.Equal("", Shown(page, "divLbl_chartindate"))
+        Assert.DoesNotContain("LblConStatus", page)
+        Assert.Equal("../MRD/TrackChart.aspx?refno=&ptno=TEST2&callfrom=trackchart&type=N&Outdate=&Ipno=", Shown(page, "iFrameGraphPage"))
     End Sub
 
     <Fact>
