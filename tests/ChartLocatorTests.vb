@@ -111,6 +111,17 @@ Public Class ChartLocatorTests
         Assert.Equal("../MRD/TrackChart.aspx?refno=&ptno=TEST2&callfrom=trackchart&type=N&Outdate=&Ipno=", Shown(page, "iFrameGraphPage"))
     End Sub
 
+    <Theory>
+    <InlineData("refno=9002&ptno=TEST1&type=I&Outdate=05%2f01%2f2026+09%3a30%3a00&Ipno=IP200", "Ward 3", "12/03/2026 08:00 AM")>
+    <InlineData("refno=&ptno=TEST1&type=R&Outdate=05%2f01%2f2026+09%3a30%3a00&Ipno=", "Records Desk", "Direct Chart Issue")>
+    <InlineData("refno=&ptno=TEST1&type=I&Outdate=&Ipno=IP200", "Ward 3", "10/03/2026 02:05 PM")>
+    <InlineData("refno=&ptno=NOPE&type=&Outdate=&Ipno=", "No data available to track chart", "No data")>
+    Public Sub TrackChartShowsTheMovementItsAddressNames(ByVal query As String, ByVal shown1 As String, ByVal shown2 As String)
+        Dim page = Client.GetStringAsync(New Uri(New Uri(PageUrl), "MRD/TrackChart.aspx?" & query)).Result
+        Assert.Contains(shown1, page)
+        Assert.Contains(shown2, page)
+    End Sub
+
     <Fact>
     Public Sub OpenedFromTheListLocatesAtOnceAndKeepsThePatientBoxDisabled()
         Dim page = Open("?callfrom=List&ptno=test1")
