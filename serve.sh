@@ -7,7 +7,6 @@ cd "$(dirname "$0")"
 PORT=${PORT:-8080}
 FASTCGI_PORT=${FASTCGI_PORT:-9000}
 RUN=/tmp/chartlocator
-export MONO_IOMAP=all
 
 missing=""
 for package in mono-fastcgi-server4 mono-mcs nginx-light postgresql curl; do
