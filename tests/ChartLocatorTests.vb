@@ -25,7 +25,7 @@ Public Class ChartLocatorTests
     ''' </summary>
     Private Function Post(ByVal page As String, ByVal button As String, ByVal ParamArray changes() As String) As String
         Dim form As New Dictionary(Of String, String)
-        For Each input As Match In Regex.Matches(page, "<input [^>]*name=""(\w+)""[^>]*type=""(?:text|hidden)""[^>]*>")
+        For Each input As Match In Regex.Matches(page, "<input (?=[^>]*type=""(?:text|hidden)"")[^>]*name=""(\w+)""[^>]*>")
             form(input.Groups(1).Value) = WebUtility.HtmlDecode(Regex.Match(input.Value, "value=""([^""]*)""").Groups(1).Value)
         Next
         form("__EVENTTARGET") = button
@@ -106,6 +106,7 @@ Public Class ChartLocatorTests
         Dim page = Post(Locate(Open(), "TEST1"), "btnprevload", "hdnoutdate", "05/01/2026 09:30:00", "hdnrefno", "")
         page = Locate(page, "TEST2")
         Assert.Equal("Ravi Nair", Shown(page, "divLbl_PatientName"))
+        Assert.Equal("", Shown(page, "divLbl_gender"))
         Assert.Equal("", Shown(page, "divLbl_chartindate"))
         Assert.DoesNotContain("LblConStatus", page)
         Assert.Equal("../MRD/TrackChart.aspx?refno=&ptno=TEST2&callfrom=trackchart&type=N&Outdate=&Ipno=", Shown(page, "iFrameGraphPage"))
