@@ -193,7 +193,7 @@ Partial Public Class MRD_ChartLocator
                             prevdateList = prevdateList + "<input type='hidden' value='" & HttpUtility.HtmlEncode(prevdate.Rows(m).Item("cmc_checkinslno")) & "' id='hdnchkinslno' /> </div> </td></tr>"
                             i = i - 60
                         Next
-                        prevdateList = prevdateList + "</table><div>"
+                        prevdateList = prevdateList + "</table></div>"
                         divprevdate.InnerHtml = prevdateList
 
                     End If
