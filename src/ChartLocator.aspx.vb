@@ -178,7 +178,6 @@ Partial Public Class MRD_ChartLocator
                     End If
                     prevdate = objchartBLL.PreviousChartoutDates(txtPatientID.Value.Trim())
                     If prevdate.Rows.Count > 0 Then
-                        Dim i As Integer = 180
                         Dim chcType As String
                         prevdateList = "<table style='margin-top:-78px;'><tr style=''><td><h1 class='SubText'>Previous Chart Out Date </h1></td></tr></table><div id='divprev' class='LGBorder' style='border:1px solid rgb(202, 202, 202);color:black;overflow-y:auto'><table id='tblprev' style='margin-top: 0px;width: 100%;'>"
                         For m As Integer = 0 To prevdate.Rows.Count - 1
@@ -191,7 +190,6 @@ Partial Public Class MRD_ChartLocator
                             ' attribute quotes.
                             prevdateList = prevdateList + "<input type='hidden' value='" & HttpUtility.HtmlEncode(prevdate.Rows(m).Item("vsc_slno")) & "' id='hdnvisitno' /> <input type='hidden' value='" & HttpUtility.HtmlEncode(prevdate.Rows(m).Item("chc_type")) & "' id='hdnchctype' />"
                             prevdateList = prevdateList + "<input type='hidden' value='" & HttpUtility.HtmlEncode(prevdate.Rows(m).Item("cmc_checkinslno")) & "' id='hdnchkinslno' /> </div> </td></tr>"
-                            i = i - 60
                         Next
                         prevdateList = prevdateList + "</table></div>"
                         divprevdate.InnerHtml = prevdateList
