@@ -109,7 +109,6 @@ Partial Public Class MRD_ChartLocator
         Return True
     End Function
     Public Function FillPatientdetails() As Boolean
-        Dim _GenFunction As New GenFunction
         Dim _PatientBAL As New PatientBLL
         Dim SearchTable As New DataTable
         Dim prevdate As New DataTable

@@ -4,9 +4,6 @@ Imports Npgsql
 
 Namespace Cylaza.Mediware.CAS.Core
 
-    Public Class GenFunction
-    End Class
-
     Public Class PatientBLL
         ''' <summary>
         ''' Returns the stored form of a typed patient number: trimmed and in upper case.
